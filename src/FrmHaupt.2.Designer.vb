@@ -1,0 +1,64 @@
+Partial Class FrmHaupt
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PicSettings As System.Windows.Forms.PictureBox
+    Friend WithEvents PicHome As System.Windows.Forms.PictureBox
+    Friend WithEvents PicInfoAbout As System.Windows.Forms.PictureBox
+    Friend WithEvents PanLayout As System.Windows.Forms.Panel
+    Friend WithEvents PanInfoAbout As System.Windows.Forms.Panel
+    Friend WithEvents PanSettings As System.Windows.Forms.Panel
+    Friend WithEvents PanHome As System.Windows.Forms.Panel
+    Friend WithEvents PanMenue As System.Windows.Forms.Panel
+    Friend WithEvents PanPCDLRN As System.Windows.Forms.Panel
+    Friend WithEvents PicPCDLRN As System.Windows.Forms.PictureBox
+    Friend WithEvents PanCOMSettings As System.Windows.Forms.Panel
+    Friend WithEvents TbxDataBits As System.Windows.Forms.TextBox
+    Friend WithEvents TbxBaudRate As System.Windows.Forms.TextBox
+    Friend WithEvents LblStopBits As System.Windows.Forms.Label
+    Friend WithEvents lblDataBits As System.Windows.Forms.Label
+    Friend WithEvents LblParity As System.Windows.Forms.Label
+    Friend WithEvents LblBaudRate As System.Windows.Forms.Label
+    Friend WithEvents lblHandshakes As System.Windows.Forms.Label
+    Friend WithEvents CbxStopBits As System.Windows.Forms.ComboBox
+    Friend WithEvents CbxParity As System.Windows.Forms.ComboBox
+    Friend WithEvents CbxHandshakes As System.Windows.Forms.ComboBox
+    Friend WithEvents PanTitelPCDLRN As System.Windows.Forms.Panel
+    Friend WithEvents PanTitelInfoAbout As System.Windows.Forms.Panel
+    Friend WithEvents PanTitelSettings As System.Windows.Forms.Panel
+    Friend WithEvents PanTitelHome As System.Windows.Forms.Panel
+    Friend WithEvents LblInfoAbout As System.Windows.Forms.Label
+    Friend WithEvents LblPCDLRN As System.Windows.Forms.Label
+    Friend WithEvents LblSettings As System.Windows.Forms.Label
+    Friend WithEvents LblHome As System.Windows.Forms.Label
+    Friend WithEvents PanLanguage As System.Windows.Forms.Panel
+    Friend WithEvents LblLanguage As System.Windows.Forms.Label
+    Friend WithEvents CbxLanguage As System.Windows.Forms.ComboBox
+    Friend WithEvents LblCOMParameter As System.Windows.Forms.Label
+    Friend WithEvents DGVMeasurementData As System.Windows.Forms.DataGridView
+    Friend WithEvents LblSensoren As System.Windows.Forms.Label
+    Friend WithEvents LblSensorenCounter As System.Windows.Forms.Label
+    Friend WithEvents CbxSensorsCounter As System.Windows.Forms.ComboBox
+    Friend WithEvents LblMeasurementData As System.Windows.Forms.Label
+    Friend WithEvents PicReadForMeasurementData As System.Windows.Forms.PictureBox
+    Friend WithEvents PanMeasurementValues As System.Windows.Forms.Panel
+    Friend WithEvents PicWriteCommand As System.Windows.Forms.PictureBox
+    Friend WithEvents CbxDataReadingType As System.Windows.Forms.ComboBox
+    Friend WithEvents LblCommandProperties As System.Windows.Forms.Label
+    Friend WithEvents CbxFeatureType As System.Windows.Forms.ComboBox
+    Friend WithEvents LblFeatureType As System.Windows.Forms.Label
+    Friend WithEvents LblNominal As System.Windows.Forms.Label
+    Friend WithEvents TbxNominal As System.Windows.Forms.TextBox
+    Friend WithEvents CbxAxis As System.Windows.Forms.ComboBox
+    Friend WithEvents LblAxis As System.Windows.Forms.Label
+    Friend WithEvents TbxUpperTolerance As System.Windows.Forms.TextBox
+    Friend WithEvents TbxLowerTolerance As System.Windows.Forms.TextBox
+    Friend WithEvents LblUpperTolerance As System.Windows.Forms.Label
+    Friend WithEvents LblLowerTolerance As System.Windows.Forms.Label
+    Friend WithEvents LblSensor As System.Windows.Forms.Label
+    Friend WithEvents CbxSensor As System.Windows.Forms.ComboBox
+    Friend WithEvents LblFeatureName As System.Windows.Forms.Label
+    Friend WithEvents TbxFeatureName As System.Windows.Forms.TextBox
+    Friend WithEvents PanReading As System.Windows.Forms.Panel
+    Friend WithEvents ValueLicenseScope As System.Windows.Forms.Label
+
+End Class
