@@ -24,7 +24,7 @@ Partial Public Class FrmHaupt
             My.Settings.Reload()
 
             AppSettings.IsBETAVersion = False
-            AppSettings.StartUpPath = Application.StartupPath
+            AppSettings.StartUpPath = System.Windows.Forms.Application.StartupPath
 
             ' Later code appends file and folder names directly, so the path must end in a
             ' backslash.
@@ -45,7 +45,7 @@ Partial Public Class FrmHaupt
                     AppSettings.UsedCPU = "x64"
             End Select
 
-            AppSettings.Path = Application.StartupPath & "\"
+            AppSettings.Path = System.Windows.Forms.Application.StartupPath & "\"
             AppSettings.FolderAlleUserSettings = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments).ToString & "\Contoso\" & My.Application.Info.AssemblyName & "\"
 
             Me.Text = My.Application.Info.ProductName & " " & MainFormVersion(False)
@@ -161,7 +161,7 @@ Partial Public Class FrmHaupt
             ' The count includes this process, so more than one means another instance is already
             ' running. End stops the process at once, without raising the form's closing events,
             ' and discards everything set up above.
-            If Process.GetProcessesByName(Application.ProductName).Length > 1 Then
+            If Process.GetProcessesByName(System.Windows.Forms.Application.ProductName).Length > 1 Then
                 End
             End If
 
@@ -408,16 +408,11 @@ Partial Public Class FrmHaupt
                     With Cmx
 
                         .Items.Clear()
-                        ' Item 0 is the placeholder string 80, which takes the place of the first
-                        ' entry of SerialPortNames. With no ports present, the placeholder is not
-                        ' added either.
+                        ' Item 0 is the placeholder string 80, followed by every entry of
+                        ' SerialPortNames.
+                        .Items.Add(Language_Strings_For_Menu(80))
                         For i As Integer = 0 To My.Computer.Ports.SerialPortNames.Count - 1
-
-                            If i = 0 Then
-                                .Items.Add(Language_Strings_For_Menu(80))
-                            Else
-                                .Items.Add(My.Computer.Ports.SerialPortNames(i).ToString)
-                            End If
+                            .Items.Add(My.Computer.Ports.SerialPortNames(i).ToString)
                         Next
 
                         ' Add all other Sensornames inside of actual opened settings file
@@ -507,7 +502,7 @@ Partial Public Class FrmHaupt
             With LicenseHeaderTextForComment
                 .LicenseOrLicenseRequestFile = "EDM_Inspection Planer_license.dat"
                 .CodeKeyForReadLicenseOrLicenseRequest = 100
-                .ApplicationPath = Application.StartupPath
+                .ApplicationPath = System.Windows.Forms.Application.StartupPath
                 If Strings.Right(.ApplicationPath, 1) <> "\" Then .ApplicationPath &= "\"
                 ' This folder is built under CommonApplicationData. It differs from
                 ' AppSettings.FolderAlleUserSettings, which loading builds under CommonDocuments.

@@ -178,7 +178,7 @@ Module mdlFunktionen
 
     Public Function MainFormVersion(Optional GetBuild As Boolean = False) As String
         Try
-            Dim MYVFI = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
+            Dim MYVFI = FileVersionInfo.GetVersionInfo(System.Windows.Forms.Application.ExecutablePath)
             Dim MyFileBuildPart As Integer = MYVFI.FilePrivatePart
             Dim IsAdmin As String = String.Empty
 
@@ -277,7 +277,7 @@ Module mdlFunktionen
         Try
             MSGBOXCommentsApplicationInformations.LicenseOrLicenseRequestFile = "BelveTia_license.dat"
             MSGBOXCommentsApplicationInformations.CodeKeyForReadLicenseOrLicenseRequest = 100
-            MSGBOXCommentsApplicationInformations.ApplicationPath = Application.StartupPath
+            MSGBOXCommentsApplicationInformations.ApplicationPath = System.Windows.Forms.Application.StartupPath
 
             ' Both folders end with a backslash so that file names can be appended directly.
             If Not Strings.Right(MSGBOXCommentsApplicationInformations.ApplicationPath, 1) = "\" Then
@@ -294,7 +294,7 @@ Module mdlFunktionen
             ' The same code key is kept in AppSettings.gintProductCode for use outside the licence
             ' object.
             AppSettings.gintProductCode = MSGBOXCommentsApplicationInformations.SoftwareCodeKey
-            MSGBOXCommentsApplicationInformations.ApplicationMajorVersion = FileVersionInfo.GetVersionInfo(Application.ExecutablePath).FileMajorPart
+            MSGBOXCommentsApplicationInformations.ApplicationMajorVersion = FileVersionInfo.GetVersionInfo(System.Windows.Forms.Application.ExecutablePath).FileMajorPart
             MSGBOXCommentsApplicationInformations.CommentApplicationMajorVersionIsHigherThanInLicense = "The license you are using is not matching to the product"
             MSGBOXCommentsApplicationInformations.CommentExpiryDateExceeded = "Expiry Date Exceeded"
             MSGBOXCommentsApplicationInformations.CommentExpiryDateWillBeExceeded1 = "The license will expire in "
@@ -432,11 +432,11 @@ Module mdlFunktionen
                         ' each time the Settings panel is left. So while all ports are connected
                         ' and arguments are present, the argument handling runs again each time,
                         ' including an immediate read for "A".
-                        If Not Command().ToString() = String.Empty Then
+                        If Not Interaction.Command().ToString() = String.Empty Then
                             ' Arguments have the form FeatureID:DataReadingType:Sensor, for
                             ' example PNT1_X_1:A:2. Any other number of parts shows a message and
                             ' closes the form, so a FeatureID cannot itself contain ":".
-                            Dim ArgMentenSplit() As String = Split(Command().ToString(), ":")
+                            Dim ArgMentenSplit() As String = Split(Interaction.Command().ToString(), ":")
 
                             If ArgMentenSplit.Length = 3 Then
                                 .PanPicHome.Visible = True

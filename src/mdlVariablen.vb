@@ -4,6 +4,10 @@ Module mdlVariablen
     ''' </summary>
     Public PCD As PcdObjects
     ''' <summary>
+    ''' What the licence check returned; Valid is False until a licence is read.
+    ''' </summary>
+    Public LicenseValid As Engine_PCDLRN.License.LicenseInfos
+    ''' <summary>
     ''' A structure: a local copy is a separate value, so changes must go through this field to be
     ''' seen elsewhere.
     ''' </summary>
