@@ -267,6 +267,8 @@ Namespace Engine
                 Port.ReadTimeout = Data.ReadTimeout
                 Port.WriteTimeout = Data.WriteTimeout
                 Port.Open()
+                ' Nothing that came while the port was closed counts, as on a real line.
+                Port.DiscardInBuffer()
                 Return Port
             Catch
                 Port.Dispose()
