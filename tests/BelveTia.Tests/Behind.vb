@@ -1,4 +1,5 @@
 Imports System.Globalization
+Imports System.IO.Ports
 Imports System.Reflection
 Imports System.Threading
 
@@ -19,12 +20,15 @@ Friend Class Behind
     Friend ReadOnly Licence As New Engine_PCDLRN.License.LicenseInfos With {.Valid = True, .ExpiryDate = "unbegrenzt"}
     Friend Form As FrmHaupt
     ''' <summary>The messages that the start showed.</summary>
-    Friend Messages As List(Of String)
+    Friend ReadOnly Messages As New List(Of String)
 
-    Friend Sub New()
+    ''' <summary>
+    ''' A start in a new settings folder, or in the folder of an earlier start.
+    ''' </summary>
+    Friend Sub New(Optional Folder As String = Nothing)
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
-        Folder = Path.Combine(Path.GetTempPath(), "BelveTia.Tests", Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Folder & "LanguageFiles")
+        Me.Folder = If(Folder, Path.Combine(Path.GetTempPath(), "BelveTia.Tests", Guid.NewGuid().ToString("N")) & "/")
+        Directory.CreateDirectory(Me.Folder & "LanguageFiles")
         DefaultSettings()
         Global.BelveTia.My.MyProject.Forms.FrmHaupt = Nothing
         ' What the load sets up first.
@@ -32,7 +36,7 @@ Friend Class Behind
         AppSettings.StringIfNoValuesRecived = "No values recived"
         AppSettings.StartUpPath = Path.GetDirectoryName(GetType(FrmHaupt).Assembly.Location) & "\"
         AppSettings.Path = AppSettings.StartUpPath
-        AppSettings.FolderAlleUserSettings = Folder
+        AppSettings.FolderAlleUserSettings = Me.Folder
     End Sub
 
     ''' <summary>
@@ -50,6 +54,8 @@ Friend Class Behind
 
     Friend Function Start() As FrmHaupt
         Form = Global.BelveTia.My.MyProject.Forms.FrmHaupt
+        ' The load runs with the window's handle made.
+        Dim Handle As IntPtr = Form.Handle
         ' What the load sets up next, before the licence check.
         AppSettings.Sensors = GetSensorSettingsFromXMLFile()
         If AppSettings.ConnectedDevicesCounter = 0 Then AppSettings.ConnectedDevicesCounter = 10
@@ -61,6 +67,18 @@ Friend Class Behind
             Form.CbxSensor.Items.Add(i.ToString)
         Next
         CallPrivate("MeasurementDataTabel")
+        Form.CbxHandshakes.Items.AddRange(New Object() {Handshake.None, Handshake.XOnXOff, Handshake.RequestToSend, Handshake.RequestToSendXOnXOff})
+        Form.CbxHandshakes.Text = CallPrivate("getHandshake", Settings.Handshake.ToString()).ToString()
+        Form.CbxParity.Items.AddRange(New Object() {Parity.None, Parity.Odd, Parity.Even, Parity.Mark, Parity.Space, Parity.Even})
+        Form.CbxParity.Text = CallPrivate("getParity", Settings.Parity.ToString()).ToString()
+        Form.CbxStopBits.Items.AddRange(New Object() {StopBits.None, StopBits.One, StopBits.Two, StopBits.OnePointFive})
+        Form.CbxStopBits.Text = CallPrivate("getStopBits", Settings.StopBits.ToString()).ToString()
+        Form.TbxBaudRate.Text = Settings.BaudRate
+        Form.TbxDataBits.Text = Settings.DataBits
+        Form.TbxNominal.Text = Settings.LastNominalValue
+        Form.TbxUpperTolerance.Text = Settings.UpperTolerance
+        Form.TbxLowerTolerance.Text = Settings.LowerTolerance
+        Form.TbxFeatureName.Text = Settings.FeatureName
         CallPrivate("MechanicalButtonVisible")
         SpracheLaden()
         ' What the licence check would have set.
@@ -69,13 +87,14 @@ Friend Class Behind
         PCD = New PcdObjects
         PCD.App = LicenseValid.PCDLRNObject
         ' The load's remaining steps.
-        Messages = MessagesWhile(Sub()
-                                     AppSettings.TwinTo20Port = GetSerial()
-                                     Form.CreateDGVPortsSettings()
-                                     SetMenuLanguageStrings()
-                                     Form.PanMeasurementValues.Height = CallPrivate("PanMeasurementValuesHeight")
-                                     If AppSettings.Sensors.Count > 0 Then SetObjectsVisible(AllNotConnectedSensors())
-                                 End Sub)
+        MessagesWhile(Sub()
+                          AppSettings.TwinTo20Port = GetSerial()
+                          Form.CreateDGVPortsSettings()
+                          SetMenuLanguageStrings()
+                          Form.PanMeasurementValues.Height = CallPrivate("PanMeasurementValuesHeight")
+                          ' With no sensors the load only shows message 84.
+                          If AppSettings.Sensors.Count > 0 Then SetObjectsVisible(AllNotConnectedSensors())
+                      End Sub, Messages)
         AppSettings.FormIsLoded = True
         RemoveHandler Form.Load, [Delegate].CreateDelegate(GetType(EventHandler), Form, GetType(FrmHaupt).GetMethod("FrmHaupt_Load", BindingFlags.Instance Or BindingFlags.NonPublic))
         Form.Show()
@@ -124,10 +143,11 @@ Friend Module User
     End Sub
 
     ''' <summary>
-    ''' Runs Action and closes each message box that it shows; returns their texts.
+    ''' Runs Action and closes each message box that it shows; returns their texts, also added to
+    ''' Texts when given (a scenario that ends reads them there).
     ''' </summary>
-    Function MessagesWhile(Action As Action) As List(Of String)
-        Dim Texts As New List(Of String)
+    Function MessagesWhile(Action As Action, Optional Texts As List(Of String) = Nothing) As List(Of String)
+        If Texts Is Nothing Then Texts = New List(Of String)
         Dim Closer As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler Closer.Tick, Sub()
                                     For Each Box As Form In Application.OpenForms.Cast(Of Form).Where(Function(Open) Open.GetType().Name = "MessageBoxForm").ToList()
