@@ -23,10 +23,8 @@ Namespace Engine
     ''' Tells whether this user may do an operation in a folder, on a file or under a registry key.
     ''' </summary>
     Public Class UserAccessRights
-        Private ReadOnly PathToCheck As String
 
         Public Sub New(PathToCheck As String)
-            Me.PathToCheck = PathToCheck
         End Sub
 
         ''' <summary>

@@ -74,7 +74,7 @@ Public Class SettingsPanelTests
             Dim Folder As String
             Using Start As New Behind
                 Folder = Start.Folder
-                Start.WriteSensors("-1 -1 89")
+                Start.WriteSensors("/dev/ttyGone 1 89")
                 Dim Form As FrmHaupt = Start.Start()
                 Raise(Form.PicSettings, "OnClick")
 
@@ -85,6 +85,7 @@ Public Class SettingsPanelTests
                 Dim Ports = CType(Grid.Rows(0).Cells("Port"), DataGridViewComboBoxCell).Items.Cast(Of String)
                 Assert.Equal({"---"}.Concat(SerialPort.GetPortNames()), Ports.Take(SerialPort.GetPortNames().Length + 1))
                 Assert.Contains(TwinTo20.Port, Ports)
+                Assert.Equal("/dev/ttyGone", Ports.Last())
 
                 Grid.Rows(0).Cells("Port").Value = TwinTo20.Port
                 Grid.Rows(0).Cells("Index").Value = "1"
