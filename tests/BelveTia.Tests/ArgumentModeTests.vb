@@ -73,13 +73,8 @@ Public Class ArgumentModeTests
     End Sub
 
     Private Shared Function RunAsExternalCommand(Argument As String, TwinTo20 As Device, Optional PressButton As Boolean = False) As String
-        Return RunScenario("ArgumentModeTests.ExternalCommand", Argument, New Dictionary(Of String, String) From {{"BELVETIA_TEST_PORT", TwinTo20.Port}},
-                           Sub(Running)
-                               For Press As Integer = 1 To 30
-                                   If Running.WaitForExit(1000) OrElse Not PressButton Then Exit For
-                                   TwinTo20.Press(2)
-                               Next
-                           End Sub).Output
+        Return RunScenario("ArgumentModeTests.ExternalCommand", Argument, OnPort(TwinTo20.Port),
+                           Sub(Running) If PressButton Then TwinTo20.PressUntilEnded(Running, 2)).Output
     End Function
 
     <Fact>
@@ -112,7 +107,7 @@ Public Class ArgumentModeTests
     ''' feature, the grid and the message numbers when the process ends.
     ''' </summary>
     Friend Shared Sub ExternalCommand()
-        Dim Port As String = Environment.GetEnvironmentVariable("BELVETIA_TEST_PORT")
+        Dim Port As String = DevicePort()
         Dim Start As New Behind
         Start.WriteSensors(Port & " 1 89", Port & " 2 89")
         Dim Feature As Command = FeatureE_X_1(Start, UNITTYPE.MM)

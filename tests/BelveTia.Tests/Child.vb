@@ -48,6 +48,17 @@ Friend Module Child
     End Function
 
     ''' <summary>
+    ''' The variables that hand the device's port to a scenario, which reads it with DevicePort.
+    ''' </summary>
+    Function OnPort(Port As String) As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {{"BELVETIA_TEST_PORT", Port}}
+    End Function
+
+    Function DevicePort() As String
+        Return Environment.GetEnvironmentVariable("BELVETIA_TEST_PORT")
+    End Function
+
+    ''' <summary>
     ''' In a scenario: writes a line when the process ends, End included.
     ''' </summary>
     Sub AtExit(Report As Func(Of String))
@@ -77,6 +88,17 @@ Friend Class Device
     Friend Sub Press(Input As Integer)
         Program.StandardInput.WriteLine(Input)
         Program.StandardInput.Flush()
+    End Sub
+
+    ''' <summary>
+    ''' Presses the button once a second until the running program ends (a press that comes while
+    ''' the port is closed is lost, as on a real line).
+    ''' </summary>
+    Friend Sub PressUntilEnded(Running As Process, Input As Integer)
+        For Press As Integer = 1 To 30
+            If Running.WaitForExit(1000) Then Exit For
+            Me.Press(Input)
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -5,15 +5,11 @@
 ''' </summary>
 Public Class HomePanelTests
 
-    Private Shared Function OnPort(Port As String) As Dictionary(Of String, String)
-        Return New Dictionary(Of String, String) From {{"BELVETIA_TEST_PORT", Port}}
-    End Function
-
     ''' <summary>
     ''' Three sensors on the device: inputs 1 and 2, and index -1 (asked with "?").
     ''' </summary>
     Private Shared Function StartWithThreeSensors() As FrmHaupt
-        Dim Port As String = Environment.GetEnvironmentVariable("BELVETIA_TEST_PORT")
+        Dim Port As String = DevicePort()
         Dim Start As New Behind
         Start.WriteSensors(Port & " 1 89", Port & " 2 89", Port & " -1 90")
         Settings.WithMechanicalButton = True
@@ -52,13 +48,7 @@ Public Class HomePanelTests
     <Fact>
     Public Sub TheMechanicalButtonMakesTheTickedSensorsRead()
         Using TwinTo20 As New Device("12.345", "0.5")
-            Dim Run = RunScenario("HomePanelTests.WaitForTheButton", "", OnPort(TwinTo20.Port),
-                                  Sub(Running)
-                                      For Press As Integer = 1 To 30
-                                          If Running.WaitForExit(1000) Then Exit For
-                                          TwinTo20.Press(2)
-                                      Next
-                                  End Sub)
+            Dim Run = RunScenario("HomePanelTests.WaitForTheButton", "", OnPort(TwinTo20.Port), Sub(Running) TwinTo20.PressUntilEnded(Running, 2))
 
             Assert.Contains("WAITING False False" & vbLf, Run.Output)
             Assert.Contains("READ ;0.5;12.345 True True" & vbLf, Run.Output)

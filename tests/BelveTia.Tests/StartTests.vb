@@ -44,7 +44,7 @@ Public Class StartTests
     <Fact>
     Public Sub BehindTheLicenceTheLoadShowsTheLastPanelInTheChosenLanguage()
         Using TwinTo20 As New Device("1.5")
-            Dim Run = RunScenario("StartTests.StartBehindTheLicence", "", New Dictionary(Of String, String) From {{"BELVETIA_TEST_PORT", TwinTo20.Port}})
+            Dim Run = RunScenario("StartTests.StartBehindTheLicence", "", OnPort(TwinTo20.Port))
 
             Assert.Contains("DONE|False|True|False|False|Einstellungen|True", Run.Output)
         End Using
@@ -52,7 +52,7 @@ Public Class StartTests
 
     Friend Shared Sub StartBehindTheLicence()
         Dim Start As New Behind
-        Start.WriteSensors(Environment.GetEnvironmentVariable("BELVETIA_TEST_PORT") & " 1 89")
+        Start.WriteSensors(DevicePort() & " 1 89")
         Settings.LastActivPanel = "Settings"
         Settings.LanguageName = "9"
         Dim Form As FrmHaupt = Start.Start()
