@@ -106,6 +106,13 @@ Partial Public Class FrmHaupt
                     Case Else : SensorTempSettings.Index = TempAnySettings
                 End Select
 
+                'ValueType-Wert als string reinladen, gespeichert wie in SavedSensorSettings als 89 / 90
+                TempAnySettings = CStr(DGVPortsSettings.Rows(RowsCounter).Cells("ValueType").Value)
+                Select Case TempAnySettings
+                    Case Language_Strings_For_Menu(89) : SensorTempSettings.ValueType = 89        'Messwert
+                    Case Language_Strings_For_Menu(90) : SensorTempSettings.ValueType = 90        'Pass/Fail
+                End Select
+
                 ' One entry is added per grid row, so the list has as many entries as
                 ' DGVPortsSettings has rows.
                 ReadyList.Add(SensorTempSettings) 'Erg. Liste

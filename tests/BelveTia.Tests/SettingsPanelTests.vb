@@ -108,4 +108,24 @@ Public Class SettingsPanelTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ChangingTheSensorCountTwiceKeepsTheValueTypes()
+        Using Start As New Behind
+            Start.WriteSensors("-1 -1 89", "-1 -1 90", "-1 -1 89", "-1 -1 89")
+            Dim Form As FrmHaupt = Start.Start()
+            Raise(Form.PicSettings, "OnClick")
+
+            For Each Count As String In {"3", "2"}
+                Form.CbxSensorsCounter.SelectedItem = Count
+                Raise(Form.CbxSensorsCounter, "OnDropDownClosed")
+            Next
+            Assert.Equal(Language_Strings_For_Menu(90), Form.DGVPortsSettings.Rows(1).Cells("ValueType").Value)
+            MessagesWhile(Sub() Raise(Form.PicHome, "OnClick"))
+
+            Dim Written As New Xml.XmlDocument
+            Written.Load(SettingsFilePath())
+            Assert.Equal({"2", "90"}, {"//Counter", "//Sensor1/ValueType"}.Select(Function(Name) Written.SelectSingleNode(Name).InnerText))
+        End Using
+    End Sub
+
 End Class
