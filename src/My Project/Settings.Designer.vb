@@ -8,6 +8,13 @@ Namespace My
 
         Public Shared ReadOnly Property [Default] As MySettings = CType(Synchronized(New MySettings()), MySettings)
 
+        ' Mono saves a setting that still holds its default as an empty value: each is assigned its own value first.
+        Private Sub MySettings_SettingsSaving(sender As Object, e As Global.System.ComponentModel.CancelEventArgs) Handles Me.SettingsSaving
+            For Each Setting As Global.System.Configuration.SettingsPropertyValue In PropertyValues
+                Me(Setting.Name) = Setting.PropertyValue
+            Next
+        End Sub
+
         <Global.System.Configuration.UserScopedSetting(), Global.System.Configuration.DefaultSettingValue("1")>
         Public Property ValueFromSensor As String
             Get

@@ -37,6 +37,32 @@ Public Class CloseTests
     End Sub
 
     <Fact>
+    Public Sub ClosingSavesTheSettingsThatAFreshUserLeftUnchangedWithTheirValues()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "BelveTia.Tests", Guid.NewGuid().ToString("N")) & "/"
+
+        Dim Run = RunScenario("CloseTests.CloseAsAFreshUser", "", InFolder(Folder))
+
+        Assert.Contains("ENDED 10 53 E", Run.Output)
+    End Sub
+
+    Friend Shared Sub CloseAsAFreshUser()
+        Dim Start As New Behind(Environment.GetEnvironmentVariable("BELVETIA_TEST_FOLDER"))
+        Start.WriteSensors("-1 -1 89")
+        ' Mono keeps the settings in <local application data>/<company>/<exe>_Url_<hash>/user.config.
+        Settings.Save()
+        For Each Stored As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "BelveTia.Tests"), "user.config", SearchOption.AllDirectories)
+            File.Delete(Stored)
+        Next
+        Settings.Reload()
+        Dim Form As FrmHaupt = Start.Start()
+        AtExit(Function()
+                   Settings.Reload()
+                   Return "ENDED " & Settings.LanguageName & " " & Settings.LastAxis & " " & Settings.FeatureName
+               End Function)
+        Form.Close()
+    End Sub
+
+    <Fact>
     Public Sub AnErrorIsShownAndLoggedWhileTheMeasuringProgramRunsAndTheProgramEndsInEveryCase()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "BelveTia.Tests", Guid.NewGuid().ToString("N")) & "/"
         Dim Silent = RunScenario("CloseTests.FailInTheProgram", "", InFolder(Folder))
