@@ -38,15 +38,13 @@ Public Class CloseTests
 
     <Fact>
     Public Sub ClosingSavesTheSettingsThatAFreshUserLeftUnchangedWithTheirValues()
-        Dim Folder As String = Path.Combine(Path.GetTempPath(), "BelveTia.Tests", Guid.NewGuid().ToString("N")) & "/"
-
-        Dim Run = RunScenario("CloseTests.CloseAsAFreshUser", "", InFolder(Folder))
+        Dim Run = RunScenario("CloseTests.CloseAsAFreshUser")
 
         Assert.Contains("ENDED 10 53 E", Run.Output)
     End Sub
 
     Friend Shared Sub CloseAsAFreshUser()
-        Dim Start As New Behind(Environment.GetEnvironmentVariable("BELVETIA_TEST_FOLDER"))
+        Dim Start As New Behind
         Start.WriteSensors("-1 -1 89")
         ' Mono keeps the settings in <local application data>/<company>/<exe>_Url_<hash>/user.config.
         Settings.Save()
