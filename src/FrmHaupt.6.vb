@@ -149,8 +149,9 @@ Partial Public Class FrmHaupt
                     .Items.Add(SensorCount.ToString)
                 Next
 
-                ' Restores the saved sensor choice; otherwise the first sensor is selected.
-                Select Case CDbl(SensorsCounter) <= CbxSensor.Items.Count
+                ' Restores the saved sensor choice while it lies within the list; otherwise the first
+                ' sensor is selected.
+                Select Case My.Settings.ValueFromSensor <= CbxSensor.Items.Count
                     Case True : CbxSensor.Text = My.Settings.ValueFromSensor
                     Case False : CbxSensor.SelectedIndex = 0
                 End Select

@@ -109,9 +109,10 @@ Public Class SettingsPanelTests
     End Sub
 
     <Fact>
-    Public Sub ChangingTheSensorCountTwiceKeepsTheValueTypes()
+    Public Sub ChangingTheSensorCountTwiceKeepsTheValueTypesAndDropsASavedSensorBeyondIt()
         Using Start As New Behind
             Start.WriteSensors("-1 -1 89", "-1 -1 90", "-1 -1 89", "-1 -1 89")
+            Settings.ValueFromSensor = "4"
             Dim Form As FrmHaupt = Start.Start()
             Raise(Form.PicSettings, "OnClick")
 
@@ -120,6 +121,7 @@ Public Class SettingsPanelTests
                 Raise(Form.CbxSensorsCounter, "OnDropDownClosed")
             Next
             Assert.Equal(Language_Strings_For_Menu(90), Form.DGVPortsSettings.Rows(1).Cells("ValueType").Value)
+            Assert.Equal("1", Form.CbxSensor.Text)
             MessagesWhile(Sub() Raise(Form.PicHome, "OnClick"))
 
             Dim Written As New Xml.XmlDocument
