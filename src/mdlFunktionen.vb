@@ -676,7 +676,7 @@ Module mdlFunktionen
 
                         ' Sensor is 1-based. An out-of-range sensor shows a message and then
                         ' reaches the same Return True as a written value. True therefore means
-                        ' the feature was found, not that PutText succeeded.
+                        ' the value was written or the sensor was named.
                         If ReciwedArguments.Sensor - 1 < AppSettings.Sensors.Count Then
                             strPCDLRN = MesswertVonMesschieber
 
@@ -793,10 +793,16 @@ Module mdlFunktionen
                                             End Select
 
                                     End Select
+                                    ' A value that was not written is named, as is an answer that is no number.
+                                    If Not bOK Then
+                                        MsgBox(Language_Strings_For_Menu(79) & vbCr & Language_Strings_For_Menu(32) & " <" & ValueFromDevice & ">", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, My.Application.Info.ProductName & " Version: " & My.Application.Info.Version.ToString())
+                                        Return False
+                                    End If
                                 Else
                                     Return False
                                 End If
                             Else
+                                MsgBox(Language_Strings_For_Menu(79) & vbCr & Language_Strings_For_Menu(32) & " <" & ValueFromDevice & ">", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, My.Application.Info.ProductName & " Version: " & My.Application.Info.Version.ToString())
                                 Return False
                             End If
                         Else

@@ -55,7 +55,7 @@ Public Class ArgumentModeTests
     End Sub
 
     <Fact>
-    Public Sub NothingIsWrittenIntoAMissingFeatureOrFromAnAnswerThatIsNoNumber()
+    Public Sub NothingIsWrittenIntoAMissingFeatureOrFromAnAnswerThatIsNoNumberAndBothAreNamed()
         Using Start As New Behind
             Start.WriteSensors("-1 -1 90")
             Start.Start()
@@ -64,10 +64,10 @@ Public Class ArgumentModeTests
             Dim Messages As List(Of String) = MessagesWhile(Sub()
                                                                 Assert.False(UpdateValues(Arguments("E_Y_1:A:1"), "0.05"))
                                                                 Assert.False(UpdateValues(Arguments("E_X_1:A:1"), AppSettings.StringIfNoValuesRecived))
+                                                                Assert.False(UpdateValues(Arguments("E_X_1:A:1"), "ERR"))
                                                             End Sub)
-            Assert.False(UpdateValues(Arguments("E_X_1:A:1"), "ERR"))
 
-            Assert.Equal({Language_Strings_For_Menu(70) & vbCr & "<E_Y_1>", Language_Strings_For_Menu(70) & vbCr & "<E_X_1>"}, Messages)
+            Assert.Equal({Language_Strings_For_Menu(70) & vbCr & "<E_Y_1>", Language_Strings_For_Menu(70) & vbCr & "<E_X_1>", Language_Strings_For_Menu(79) & vbCr & Language_Strings_For_Menu(32) & " <ERR>"}, Messages)
             Assert.Equal("10", Feature.GetText(ENUM_FIELD_TYPES.MEAS_X, 0))
         End Using
     End Sub
