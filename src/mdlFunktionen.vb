@@ -457,12 +457,11 @@ Module mdlFunktionen
                                     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                                     ' Start PCD or start application without preselect features with unselect Checkboxes from Sensors
                                     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-                                    If Not AppSettings.RecivedArguments.FeatureID = String.Empty And Not AppSettings.RecivedArguments.DataReadingType = String.Empty And IsNumeric(AppSettings.RecivedArguments.Sensor) Then
+                                    If Not AppSettings.RecivedArguments.FeatureID = String.Empty And Not AppSettings.RecivedArguments.DataReadingType = String.Empty And IsNumeric(AppSettings.RecivedArguments.Sensor) AndAlso AppSettings.RecivedArguments.Sensor > 0 Then
                                         If Not IsNothing(AppSettings.RecivedArguments.FeatureID) And Not IsNothing(AppSettings.RecivedArguments.DataReadingType) And Not IsNothing(AppSettings.RecivedArguments.Sensor) Then
                                             ' Sensor 2 checks row 1 only and unchecks all others.
                                             ' The grid is then disabled so the selection stays
-                                            ' fixed. A sensor of 0 or less passes this test but
-                                            ' checks no row.
+                                            ' fixed.
                                             If AppSettings.RecivedArguments.Sensor <= AppSettings.Sensors.Count Then
 
                                                 For i = 0 To AppSettings.Sensors.Count - 1
@@ -477,6 +476,7 @@ Module mdlFunktionen
                                             Else
                                                 MsgBox(Language_Strings_For_Menu(86) & vbCrLf & "<" & AppSettings.RecivedArguments.Sensor & ">", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, My.Application.Info.ProductName & " Version: " & My.Application.Info.Version.ToString())
                                                 FrmHaupt.Close()
+                                                Exit Sub
                                             End If
                                         End If
 
