@@ -350,7 +350,7 @@ Module mdlSprache
         .LblFeatureName.Text = Language_Strings_For_Menu(64) 'Feature Name
         .ChkWithMechanicalButton.Text = Language_Strings_For_Menu(85) 'With Mechanical Button
 
-        Dim aTooltip As New System.Windows.Forms.ToolTip
+        Static aTooltip As New System.Windows.Forms.ToolTip
         aTooltip.SetToolTip(.PicHome, Nothing)
         aTooltip.SetToolTip(.PicSettings, Nothing)
         aTooltip.SetToolTip(.PicPCDLRN, Nothing)
