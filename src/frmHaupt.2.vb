@@ -131,7 +131,6 @@ Partial Public Class FrmHaupt
                 .Items.Add(IO.Ports.Parity.Even)
                 .Items.Add(IO.Ports.Parity.Mark)
                 .Items.Add(IO.Ports.Parity.Space)
-                .Items.Add(IO.Ports.Parity.Even)
                 .Text = getParity(My.Settings.Parity).ToString
             End With
 
@@ -140,7 +139,6 @@ Partial Public Class FrmHaupt
             End With
 
             With CbxStopBits
-                .Items.Add(IO.Ports.StopBits.None)
                 .Items.Add(IO.Ports.StopBits.One)
                 .Items.Add(IO.Ports.StopBits.Two)
                 .Items.Add(IO.Ports.StopBits.OnePointFive)
