@@ -793,15 +793,12 @@ Module mdlFunktionen
                                             End Select
 
                                     End Select
-                                    ' A value that was not written is named, as is an answer that is no number.
-                                    If Not bOK Then
-                                        MsgBox(Language_Strings_For_Menu(79) & vbCr & Language_Strings_For_Menu(32) & " <" & ValueFromDevice & ">", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, My.Application.Info.ProductName & " Version: " & My.Application.Info.Version.ToString())
-                                        Return False
-                                    End If
                                 Else
                                     Return False
                                 End If
-                            Else
+                            End If
+                            ' A value that was not written is named, as is an answer that is no number.
+                            If Not bOK Then
                                 MsgBox(Language_Strings_For_Menu(79) & vbCr & Language_Strings_For_Menu(32) & " <" & ValueFromDevice & ">", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, My.Application.Info.ProductName & " Version: " & My.Application.Info.Version.ToString())
                                 Return False
                             End If
