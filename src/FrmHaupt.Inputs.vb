@@ -7,7 +7,7 @@ Partial Public Class FrmHaupt
     ''' Runs on MouseLeave, not on focus loss, so a typed value is stored only once the pointer
     ''' leaves the box.
     ''' </summary>
-    Private Sub tbxBoundRate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbxBaudRate.MouseLeave
+    Private Sub TbxBaudRate_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbxBaudRate.MouseLeave
         Try
             If IsNumeric(sender.Text) Then
                 sender.Text = (sender.Text.Replace(",", ".")) 'am punkt kann er rechnen
@@ -170,7 +170,7 @@ Partial Public Class FrmHaupt
 
     End Function
 
-    Private Sub tbxDataBits_LostFocus(sender As Object, e As EventArgs) Handles TbxDataBits.MouseLeave
+    Private Sub TbxDataBits_MouseLeave(sender As Object, e As EventArgs) Handles TbxDataBits.MouseLeave
         Try
             If IsNumeric(sender.Text) Then
                 sender.Text = (sender.Text.Replace(",", ".")) 'am punkt kann er rechnen
@@ -186,7 +186,7 @@ Partial Public Class FrmHaupt
         End Try
     End Sub
 
-    Private Sub TbxLowerTolerance_LostFocus(sender As Object, e As EventArgs) Handles TbxLowerTolerance.MouseLeave
+    Private Sub TbxLowerTolerance_MouseLeave(sender As Object, e As EventArgs) Handles TbxLowerTolerance.MouseLeave
         Try
             If IsNumeric(sender.Text) Then
                 sender.Text = (sender.Text.Replace(",", ".")) 'am punkt kann er rechnen
@@ -202,7 +202,7 @@ Partial Public Class FrmHaupt
         End Try
     End Sub
 
-    Private Sub TbxUpperTolerance_LostFocus(sender As Object, e As EventArgs) Handles TbxUpperTolerance.MouseLeave
+    Private Sub TbxUpperTolerance_MouseLeave(sender As Object, e As EventArgs) Handles TbxUpperTolerance.MouseLeave
         Try
             If IsNumeric(sender.Text) Then
                 sender.Text = (sender.Text.Replace(",", ".")) 'am punkt kann er rechnen
@@ -217,7 +217,7 @@ Partial Public Class FrmHaupt
         End Try
     End Sub
 
-    Private Sub TbxNominal_LostFocus(sender As Object, e As EventArgs) Handles TbxNominal.MouseLeave
+    Private Sub TbxNominal_MouseLeave(sender As Object, e As EventArgs) Handles TbxNominal.MouseLeave
         Try
             If IsNumeric(sender.Text) Then
                 sender.Text = (sender.Text.Replace(",", ".")) 'am punkt kann er rechnen
@@ -232,7 +232,7 @@ Partial Public Class FrmHaupt
         End Try
     End Sub
 
-    Private Sub TbxFeatureName_LostFocus(sender As Object, e As EventArgs) Handles TbxFeatureName.MouseLeave
+    Private Sub TbxFeatureName_MouseLeave(sender As Object, e As EventArgs) Handles TbxFeatureName.MouseLeave
         Try
             If sender.Text <> String.Empty Then
                 ' A non-empty feature name is stored in upper case; an empty box gets the stored

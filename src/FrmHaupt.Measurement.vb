@@ -14,13 +14,13 @@ Partial Public Class FrmHaupt
                 ' The index of the menu string is stored rather than the text, so the choice
                 ' survives a language change. Text that matches no entry leaves LastAxis
                 ' unchanged.
-                Case Language_Strings_For_Menu(53) : My.Settings.LastAxis = 53
-                Case Language_Strings_For_Menu(54) : My.Settings.LastAxis = 54
-                Case Language_Strings_For_Menu(55) : My.Settings.LastAxis = 55
-                Case Language_Strings_For_Menu(56) : My.Settings.LastAxis = 56
-                Case Language_Strings_For_Menu(57) : My.Settings.LastAxis = 57
-                Case Language_Strings_For_Menu(58) : My.Settings.LastAxis = 58
-                Case Language_Strings_For_Menu(59) : My.Settings.LastAxis = 59
+                Case Language_Strings_For_Menu(AxisType.X) : My.Settings.LastAxis = AxisType.X
+                Case Language_Strings_For_Menu(AxisType.Y) : My.Settings.LastAxis = AxisType.Y
+                Case Language_Strings_For_Menu(AxisType.Z) : My.Settings.LastAxis = AxisType.Z
+                Case Language_Strings_For_Menu(AxisType.Diam) : My.Settings.LastAxis = AxisType.Diam
+                Case Language_Strings_For_Menu(AxisType.R) : My.Settings.LastAxis = AxisType.R
+                Case Language_Strings_For_Menu(AxisType.L) : My.Settings.LastAxis = AxisType.L
+                Case Language_Strings_For_Menu(AxisType.A) : My.Settings.LastAxis = AxisType.A
             End Select
         Catch ex As Exception
             DebugdateiSchreibenUndSchliessen(ex.StackTrace)
@@ -235,7 +235,7 @@ Partial Public Class FrmHaupt
         End Try
     End Sub
 
-    Private Sub ValueDongleOrEID_LostFocus(sender As Object, e As EventArgs) Handles ValueDongleOrEID.MouseLeave
+    Private Sub ValueDongleOrEID_MouseLeave(sender As Object, e As EventArgs) Handles ValueDongleOrEID.MouseLeave
         Try
             ' On mouse leave the text is reset to the stored dongle ID, so edits in this field are
             ' not kept.

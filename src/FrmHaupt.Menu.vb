@@ -182,16 +182,16 @@ Partial Public Class FrmHaupt
     ''' This is the reverse of getHandshake, from the enum name back to 0 to 3. An unknown name
     ''' gives 1, but an exception gives 2.
     ''' </summary>
-    Private Function getHandshakeIndex(Parity As String) As Integer
+    Private Function getHandshakeIndex(Handshake As String) As Integer
         Try
-            Select Case Parity
-                Case Handshake.None.ToString
+            Select Case Handshake
+                Case System.IO.Ports.Handshake.None.ToString
                     Return 0
-                Case Handshake.XOnXOff.ToString
+                Case System.IO.Ports.Handshake.XOnXOff.ToString
                     Return 1
-                Case Handshake.RequestToSend.ToString
+                Case System.IO.Ports.Handshake.RequestToSend.ToString
                     Return 2
-                Case Handshake.RequestToSendXOnXOff.ToString
+                Case System.IO.Ports.Handshake.RequestToSendXOnXOff.ToString
                     Return 3
                 Case Else
                     Return 1
@@ -332,10 +332,10 @@ Partial Public Class FrmHaupt
                     If currentelement.MainWindowTitle <> "" Then
                         Try
                             If Path.GetExtension(.MainWindowTitle).ToUpper.Contains(".PDF") Then
-                                Dim _AdobeEdgeRunTime() As Process = Process.GetProcessesByName(.ProcessName)
-                                For i As Integer = _AdobeEdgeRunTime.Length - 1 To 0 Step -1
+                                Dim PDFViewerProcesses() As Process = Process.GetProcessesByName(.ProcessName)
+                                For i As Integer = PDFViewerProcesses.Length - 1 To 0 Step -1
                                     Try
-                                        _AdobeEdgeRunTime(i).Kill()
+                                        PDFViewerProcesses(i).Kill()
                                     Catch ex As Exception
                                     End Try
                                 Next i
@@ -407,19 +407,19 @@ Partial Public Class FrmHaupt
             ' Only the setting values 53 to 59 map to an axis letter. Any other value leaves axis
             ' empty, so the name becomes "CIR1__1".
             Select Case My.Settings.LastAxis
-                Case 53
+                Case AxisType.X
                     axis = "X"
-                Case 54
+                Case AxisType.Y
                     axis = "Y"
-                Case 55
+                Case AxisType.Z
                     axis = "Z"
-                Case 56
+                Case AxisType.Diam
                     axis = "D"
-                Case 57
+                Case AxisType.R
                     axis = "R"
-                Case 58
+                Case AxisType.L
                     axis = "L"
-                Case 59
+                Case AxisType.A
                     axis = "A"
             End Select
 

@@ -229,23 +229,23 @@ Partial Public Class FrmHaupt
                 ' Matching uses the current language strings 42 to 50, so the combo box items must
                 ' come from the same table. Text matching none of them leaves LastFeatureType
                 ' unchanged.
-                Case Language_Strings_For_Menu(42)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.PiQuad)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.PiQuad
-                Case Language_Strings_For_Menu(43)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.fivePoint)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.fivePoint
-                Case Language_Strings_For_Menu(44)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.SevenPoint)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.SevenPoint
-                Case Language_Strings_For_Menu(45)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.Piamp)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.Piamp
-                Case Language_Strings_For_Menu(46)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.NineCircle)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.NineCircle
-                Case Language_Strings_For_Menu(47)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.ThreePoint)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.ThreePoint
-                Case Language_Strings_For_Menu(48)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.Sphere)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.Sphere
-                Case Language_Strings_For_Menu(49)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.Cylinder)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.Cylinder
-                Case Language_Strings_For_Menu(50)
+                Case Language_Strings_For_Menu(SmartFixtureTypeValue.Plane)
                     My.Settings.LastFeatureType = SmartFixtureTypeValue.Plane
             End Select
             With CbxAxis

@@ -544,7 +544,7 @@ Module mdlFunktionen
     Public Sub ReadMeasurementData()
         Try
             With FrmHaupt
-                Dim dgvPortSettings As DataGridView = .DGVMeasurementData
+                Dim dgvMeasurementData As DataGridView = .DGVMeasurementData
                 ' While reading, the read icon is disabled and green. It is restored after the
                 ' loop.
                 .PicReadForMeasurementData.Enabled = False
@@ -555,7 +555,7 @@ Module mdlFunktionen
                 Dim CommunicationString As String = String.Empty
 
                 For i = 0 To AppSettings.Sensors.Count - 1
-                    If dgvPortSettings.Rows(i).Cells("Checked").Value Then
+                    If dgvMeasurementData.Rows(i).Cells("Checked").Value Then
                         port = New COMPort()
                         CommunicationData = New COMPort.CommunicationData_
                         CommunicationData.FolderAlleUserSettings = AppSettings.FolderAlleUserSettings
@@ -580,7 +580,7 @@ Module mdlFunktionen
                         CommunicationString = CommunicationString.Replace(vbCr, String.Empty)
                         CommunicationString = CommunicationString.Trim()
 
-                        With dgvPortSettings
+                        With dgvMeasurementData
                             Select Case Split(CommunicationString, "=").Length > 1
                                 Case True
                                     Select Case IsNumeric(Split(CommunicationString, "=")(1))
@@ -601,7 +601,7 @@ Module mdlFunktionen
                         ' and the form is closed.
                         With AppSettings.RecivedArguments
                             If Not IsNothing(.FeatureID) And Not IsNothing(.DataReadingType) And Not IsNothing(.Sensor) Then
-                                Dim UpdateStatus As Boolean = UpdateValues(AppSettings.RecivedArguments, dgvPortSettings.Rows(i).Cells("Value").Value)
+                                Dim UpdateStatus As Boolean = UpdateValues(AppSettings.RecivedArguments, dgvMeasurementData.Rows(i).Cells("Value").Value)
                                 AppSettings.RecivedArguments = Nothing
 
                                 FrmHaupt.Close()
@@ -668,7 +668,7 @@ Module mdlFunktionen
                     ' never written. It is reported with the same feature message as a missing
                     ' feature.
                     If Not IsNothing(PCD.Cmd) And Not ValueFromDevice = AppSettings.StringIfNoValuesRecived Then
-                        Dim MessimFromPCDLRN As Double
+                        Dim TheoFromPCDLRN As Double
                         Dim strPCDLRN As String = String.Empty
                         Dim MesswertVonMesschieber As String = ValueFromDevice
                         MesswertVonMesschieber = MesswertVonMesschieber.Replace(vbCr, String.Empty)
@@ -684,20 +684,20 @@ Module mdlFunktionen
                                 Dim strArray() As String = Split(ReciwedArguments.FeatureID, "_")
 
                                 If strArray.Length = 3 Then
-                                    ' My.Settings.Unit holds a key code. Keys.H treats the reading
-                                    ' as millimetres and divides by 25.4 for an inch program, so
-                                    ' 25.4 becomes 1. Keys.I treats it as inches and multiplies by
+                                    ' My.Settings.Unit holds the menu index of the unit. 72 (mm) treats
+                                    ' the reading as millimetres and divides by 25.4 for an inch program,
+                                    ' so 25.4 becomes 1. 73 (inch) treats it as inches and multiplies by
                                     ' 25.4 for a millimetre program, so 2 becomes 50.8. A matching
                                     ' unit, or any other Unit value, leaves the reading as it is.
                                     Select Case My.Settings.Unit
-                                        Case Keys.H '72
+                                        Case 72 'mm
                                             Select Case PCD.Part.Units
                                                 Case MeasurementProgram.UNITTYPE.INCH
                                                     strPCDLRN = CDbl(strPCDLRN) / 25.4
                                                 Case MeasurementProgram.UNITTYPE.MM
                                                     strPCDLRN = strPCDLRN
                                             End Select
-                                        Case Keys.I '73
+                                        Case 73 'inch
                                             Select Case PCD.Part.Units
                                                 Case MeasurementProgram.UNITTYPE.INCH
                                                     strPCDLRN = strPCDLRN
@@ -709,86 +709,86 @@ Module mdlFunktionen
                                     Select Case strArray(1)
                                         Case "X"
                                             'Theortisch Wert auslesen
-                                            MessimFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_X, 0)
+                                            TheoFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_X, 0)
 
-                                            ' Keys.Y adds the device value to the nominal, so
+                                            ' Value type 89 adds the device value to the nominal, so
                                             ' THEO_X 100 and a reading of 0.05 give MEAS_X 100.05.
-                                            ' Keys.Z writes the reading unchanged as the measured
+                                            ' Value type 90 writes the reading unchanged as the measured
                                             ' value. Any other ValueType writes nothing. The
                                             ' addition is numeric because VB converts the string
                                             ' operand when the other side is a Double.
                                             Select Case AppSettings.Sensors(ReciwedArguments.Sensor - 1).ValueType
-                                                Case Keys.Y
-                                                    bOK = PCD.Cmd.PutText(CStr(MessimFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_X, 0)
-                                                Case Keys.Z
+                                                Case 89
+                                                    bOK = PCD.Cmd.PutText(CStr(TheoFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_X, 0)
+                                                Case 90
                                                     bOK = PCD.Cmd.PutText((strPCDLRN), ENUM_FIELD_TYPES.MEAS_X, 0)
                                             End Select
 
                                         Case "Y"
                                             'Theortisch Wert auslesen
-                                            MessimFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_Y, 0)
+                                            TheoFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_Y, 0)
 
                                             Select Case AppSettings.Sensors(ReciwedArguments.Sensor - 1).ValueType
-                                                Case Keys.Y
-                                                    bOK = PCD.Cmd.PutText(CStr(MessimFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_Y, 0)
-                                                Case Keys.Z
+                                                Case 89
+                                                    bOK = PCD.Cmd.PutText(CStr(TheoFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_Y, 0)
+                                                Case 90
                                                     bOK = PCD.Cmd.PutText((strPCDLRN), ENUM_FIELD_TYPES.MEAS_Y, 0)
                                             End Select
 
                                         Case "Z"
                                             'Theortisch Wert auslesen
-                                            MessimFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_Z, 0)
+                                            TheoFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_Z, 0)
 
                                             Select Case AppSettings.Sensors(ReciwedArguments.Sensor - 1).ValueType
-                                                Case Keys.Y
-                                                    bOK = PCD.Cmd.PutText(CStr(MessimFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_Z, 0)
-                                                Case Keys.Z
+                                                Case 89
+                                                    bOK = PCD.Cmd.PutText(CStr(TheoFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_Z, 0)
+                                                Case 90
                                                     bOK = PCD.Cmd.PutText((strPCDLRN), ENUM_FIELD_TYPES.MEAS_Z, 0)
                                             End Select
 
                                         Case "D"
                                             'Theortisch Wert auslesen
-                                            MessimFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_DIAM, 0)
+                                            TheoFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_DIAM, 0)
 
                                             Select Case AppSettings.Sensors(ReciwedArguments.Sensor - 1).ValueType
-                                                Case Keys.Y
-                                                    bOK = PCD.Cmd.PutText(CStr(MessimFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_DIAM, 0)
-                                                Case Keys.Z
+                                                Case 89
+                                                    bOK = PCD.Cmd.PutText(CStr(TheoFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_DIAM, 0)
+                                                Case 90
                                                     bOK = PCD.Cmd.PutText((strPCDLRN), ENUM_FIELD_TYPES.MEAS_DIAM, 0)
                                             End Select
 
 
                                         Case "R"
                                             'Theortisch Wert auslesen
-                                            MessimFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_RADIUS, 0)
+                                            TheoFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_RADIUS, 0)
 
                                             Select Case AppSettings.Sensors(ReciwedArguments.Sensor - 1).ValueType
-                                                Case Keys.Y
-                                                    bOK = PCD.Cmd.PutText(CStr(MessimFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_RADIUS, 0)
-                                                Case Keys.Z
+                                                Case 89
+                                                    bOK = PCD.Cmd.PutText(CStr(TheoFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_RADIUS, 0)
+                                                Case 90
                                                     bOK = PCD.Cmd.PutText((strPCDLRN), ENUM_FIELD_TYPES.MEAS_RADIUS, 0)
                                             End Select
 
 
                                         Case "L"
                                             'Theortisch Wert auslesen
-                                            MessimFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_LENGTH, 0)
+                                            TheoFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_LENGTH, 0)
 
                                             Select Case AppSettings.Sensors(ReciwedArguments.Sensor - 1).ValueType
-                                                Case Keys.Y
-                                                    bOK = PCD.Cmd.PutText(CStr(MessimFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_LENGTH, 0)
-                                                Case Keys.Z
+                                                Case 89
+                                                    bOK = PCD.Cmd.PutText(CStr(TheoFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_LENGTH, 0)
+                                                Case 90
                                                     bOK = PCD.Cmd.PutText((strPCDLRN), ENUM_FIELD_TYPES.MEAS_LENGTH, 0)
                                             End Select
 
                                         Case "A"
                                             'Theortisch Wert auslesen
-                                            MessimFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_ANGLE, 0)
+                                            TheoFromPCDLRN = PCD.Cmd.GetText(ENUM_FIELD_TYPES.THEO_ANGLE, 0)
 
                                             Select Case AppSettings.Sensors(ReciwedArguments.Sensor - 1).ValueType
-                                                Case Keys.Y
-                                                    bOK = PCD.Cmd.PutText(CStr(MessimFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_ANGLE, 0)
-                                                Case Keys.Z
+                                                Case 89
+                                                    bOK = PCD.Cmd.PutText(CStr(TheoFromPCDLRN + strPCDLRN), ENUM_FIELD_TYPES.MEAS_ANGLE, 0)
+                                                Case 90
                                                     bOK = PCD.Cmd.PutText((strPCDLRN), ENUM_FIELD_TYPES.MEAS_ANGLE, 0)
                                             End Select
 

@@ -40,20 +40,20 @@ Module mdlSprache
 
     Try
       Dim MyUserAccessRights As New Engine.UserAccessRights("")
-      Dim BlnDirExists As Boolean
+      Dim BlnPermissionExists As Boolean
 
       If Not IO.Directory.Exists(AppSettings.FolderAlleUserSettings & "\" & "LanguageFiles" & "\") Then
         ' End stops the application at once, and the Catch below is not reached.
-        BlnDirExists = MyUserAccessRights.DirectoryPermissionsExist(AppSettings.FolderAlleUserSettings, AppSettings.FolderAlleUserSettings, "MkDir")
-        If BlnDirExists = False Then
+        BlnPermissionExists = MyUserAccessRights.DirectoryPermissionsExist(AppSettings.FolderAlleUserSettings, AppSettings.FolderAlleUserSettings, "MkDir")
+        If BlnPermissionExists = False Then
           End
         End If
         MkDir(AppSettings.FolderAlleUserSettings & "\" & "LanguageFiles" & "\")
       End If
 
       MyUserAccessRights = New Engine.UserAccessRights(AppSettings.FolderAlleUserSettings & "LanguageFiles\")
-      BlnDirExists = MyUserAccessRights.DirectoryPermissionsExist(AppSettings.FolderAlleUserSettings, AppSettings.FolderAlleUserSettings & "LanguageFiles\", "FileCopy")
-      If BlnDirExists = False Then
+      BlnPermissionExists = MyUserAccessRights.DirectoryPermissionsExist(AppSettings.FolderAlleUserSettings, AppSettings.FolderAlleUserSettings & "LanguageFiles\", "FileCopy")
+      If BlnPermissionExists = False Then
         End
       End If
 
@@ -290,7 +290,7 @@ Module mdlSprache
 
           ' Feature types are stored as their menu indices, 42 to 50. These are the same numbers
           ' SetAxisForFeatureType and SetSettingForAxisForFeatureType expect.
-          For i As Integer = 42 To 50 'Type Circle, Leastsquare_Circle, Leastsquare_Line,
+          For i As Integer = SmartFixtureTypeValue.PiQuad To SmartFixtureTypeValue.Plane
             .Add(Language_Strings_For_Menu(i))
           Next
 
@@ -509,49 +509,49 @@ Module mdlSprache
         .Items.Clear()
 
         Select Case LastFeatureType
-          ' For these types XY (58) is listed before XYZ (56), so the item order does not follow
-          ' the entry numbers.
-          Case 42, 43
-            .Items.Add(Language_Strings_For_Menu(53)) 'X
-            .Items.Add(Language_Strings_For_Menu(54)) 'Y
+          ' For these types Length (58) is listed before Diameter (56), so the item order does not
+          ' follow the entry numbers.
+          Case SmartFixtureTypeValue.PiQuad, SmartFixtureTypeValue.fivePoint
+            .Items.Add(Language_Strings_For_Menu(AxisType.X))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Y))
 
-            .Items.Add(Language_Strings_For_Menu(55)) 'Z
-            .Items.Add(Language_Strings_For_Menu(58)) 'XY
-            .Items.Add(Language_Strings_For_Menu(56)) 'XYZ
-            .Items.Add(Language_Strings_For_Menu(57)) 'W
+            .Items.Add(Language_Strings_For_Menu(AxisType.Z))
+            .Items.Add(Language_Strings_For_Menu(AxisType.L))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Diam))
+            .Items.Add(Language_Strings_For_Menu(AxisType.R))
 
-          Case 44
-            .Items.Add(Language_Strings_For_Menu(53)) 'X
-            .Items.Add(Language_Strings_For_Menu(54)) 'Y
+          Case SmartFixtureTypeValue.SevenPoint
+            .Items.Add(Language_Strings_For_Menu(AxisType.X))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Y))
 
-            .Items.Add(Language_Strings_For_Menu(55)) 'Z
-            .Items.Add(Language_Strings_For_Menu(58)) 'XY
-            .Items.Add(Language_Strings_For_Menu(59)) 'U
+            .Items.Add(Language_Strings_For_Menu(AxisType.Z))
+            .Items.Add(Language_Strings_For_Menu(AxisType.L))
+            .Items.Add(Language_Strings_For_Menu(AxisType.A))
 
-          Case 45, 47, 50
-            .Items.Add(Language_Strings_For_Menu(53)) 'X
-            .Items.Add(Language_Strings_For_Menu(54)) 'Y
+          Case SmartFixtureTypeValue.Piamp, SmartFixtureTypeValue.ThreePoint, SmartFixtureTypeValue.Plane
+            .Items.Add(Language_Strings_For_Menu(AxisType.X))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Y))
 
-            .Items.Add(Language_Strings_For_Menu(55)) 'Z
-            .Items.Add(Language_Strings_For_Menu(56)) 'XYZ
-            .Items.Add(Language_Strings_For_Menu(57)) 'W
+            .Items.Add(Language_Strings_For_Menu(AxisType.Z))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Diam))
+            .Items.Add(Language_Strings_For_Menu(AxisType.R))
 
-          Case 46
-            .Items.Add(Language_Strings_For_Menu(53)) 'X
-            .Items.Add(Language_Strings_For_Menu(54)) 'Y
-            .Items.Add(Language_Strings_For_Menu(55)) 'Z
+          Case SmartFixtureTypeValue.NineCircle
+            .Items.Add(Language_Strings_For_Menu(AxisType.X))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Y))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Z))
 
-          Case 48
-            .Items.Add(Language_Strings_For_Menu(53)) 'X
-            .Items.Add(Language_Strings_For_Menu(54)) 'Y
+          Case SmartFixtureTypeValue.Sphere
+            .Items.Add(Language_Strings_For_Menu(AxisType.X))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Y))
 
-            .Items.Add(Language_Strings_For_Menu(55)) 'Z
-            .Items.Add(Language_Strings_For_Menu(58)) 'XY
+            .Items.Add(Language_Strings_For_Menu(AxisType.Z))
+            .Items.Add(Language_Strings_For_Menu(AxisType.L))
 
-          Case 49
-            .Items.Add(Language_Strings_For_Menu(53)) 'X
-            .Items.Add(Language_Strings_For_Menu(54)) 'Y
-            .Items.Add(Language_Strings_For_Menu(55)) 'Z
+          Case SmartFixtureTypeValue.Cylinder
+            .Items.Add(Language_Strings_For_Menu(AxisType.X))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Y))
+            .Items.Add(Language_Strings_For_Menu(AxisType.Z))
 
         End Select
       End With
@@ -564,29 +564,29 @@ Module mdlSprache
   '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
   Public Sub SetSettingForAxisForFeatureType(ByVal LastFeatureType As Integer)
     Try
-      ' Every branch stores 53, so any change of feature type resets the axis to X. X is present
+      ' Every branch stores X (53), so any change of feature type resets the axis to X. X is present
       ' in every list built by SetAxisForFeatureType.
       Select Case LastFeatureType
-        Case 42, 43
-          My.Settings.LastAxis = CStr(53)
+        Case SmartFixtureTypeValue.PiQuad, SmartFixtureTypeValue.fivePoint
+          My.Settings.LastAxis = AxisType.X
 
-        Case 44
-          My.Settings.LastAxis = CStr(53)
+        Case SmartFixtureTypeValue.SevenPoint
+          My.Settings.LastAxis = AxisType.X
 
-        Case 45, 47, 50
-          My.Settings.LastAxis = CStr(53)
+        Case SmartFixtureTypeValue.Piamp, SmartFixtureTypeValue.ThreePoint, SmartFixtureTypeValue.Plane
+          My.Settings.LastAxis = AxisType.X
 
-        Case 46
-          My.Settings.LastAxis = CStr(53)
+        Case SmartFixtureTypeValue.NineCircle
+          My.Settings.LastAxis = AxisType.X
 
-        Case 48
-          My.Settings.LastAxis = CStr(53)
+        Case SmartFixtureTypeValue.Sphere
+          My.Settings.LastAxis = AxisType.X
 
-        Case 49
-          My.Settings.LastAxis = CStr(53)
+        Case SmartFixtureTypeValue.Cylinder
+          My.Settings.LastAxis = AxisType.X
 
         Case Else
-          My.Settings.LastAxis = CStr(53)
+          My.Settings.LastAxis = AxisType.X
       End Select
     Catch ex As Exception
       DebugdateiSchreibenUndSchliessen(ex.StackTrace)
