@@ -92,8 +92,7 @@ Partial Public Class FrmHaupt
 
     Private Sub CbxSensorenCounter_DropDownClosed(sender As Object, e As EventArgs) Handles CbxSensorsCounter.DropDownClosed
         Try
-            ' The result is not used; the call is made for its side effects.
-            Dim myReturn = SensorCounter(CbxSensorsCounter.Text)
+            SensorCounter(CbxSensorsCounter.Text)
         Catch ex As Exception
             DebugdateiSchreibenUndSchliessen(ex.StackTrace)
         End Try
@@ -102,7 +101,7 @@ Partial Public Class FrmHaupt
     Private Sub CbxSensorenCounter_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbxSensorsCounter.SelectedIndexChanged
         Try
             If AppSettings.FormIsLoded Then
-                Dim myReturn = SensorCounter(CbxSensorsCounter.Text)
+                SensorCounter(CbxSensorsCounter.Text)
             End If
         Catch ex As Exception
             DebugdateiSchreibenUndSchliessen(ex.StackTrace)

@@ -263,7 +263,7 @@ Partial Public Class FrmHaupt
             ' FormIsLoded keeps the grid filling during load from triggering a save. "And"
             ' evaluates both operands; IsNothing does not throw on Nothing.
             If Not IsNothing(AppSettings.Sensors) And AppSettings.FormIsLoded Then
-                Dim StatusSavedSensorSettings As Boolean = SavedSensorSettings()
+                SavedSensorSettings()
             End If
         Catch ex As Exception
             DebugdateiSchreibenUndSchliessen(ex.StackTrace)
@@ -272,11 +272,7 @@ Partial Public Class FrmHaupt
 
     Private Sub dgvMeasurementData_MouseDown(sender As Object, e As MouseEventArgs) Handles DGVMeasurementData.MouseDown
         Try
-            Dim hti As DataGridView.HitTestInfo = Nothing
-            Dim cell As DataGridViewCell = Nothing
-
             With DGVMeasurementData
-                hti = .HitTest(e.Location.X, e.Location.Y)
                 Select Case e.Button
                     Case MouseButtons.Right
                         ' The menu is rebuilt on every right click. Clearing first keeps the entry
@@ -332,7 +328,6 @@ Partial Public Class FrmHaupt
     ''' Im Fehlerfall wird der Fehler protokolliert, ohne das Programm zu stoppen.
     ''' </remarks>
     Private Sub MechanicalButtonVisible()
-        Dim ErrorStop As Boolean = True
         Try
             ' Settings are written back to the checkbox, so the checkbox, the wait button and the
             ' picture position always follow My.Settings.
@@ -342,9 +337,7 @@ Partial Public Class FrmHaupt
                 ' Without the mechanical button the read picture is centred over LblHome, e.g.
                 ' (400 - 64) / 2 = 168.
                 Case False : PicReadForMeasurementData.Left = ((LblHome.Width - PicReadForMeasurementData.Width) / 2)
-                ' ErrorStop is always True here, so this case matches when the mechanical button
-                ' is enabled.
-                Case ErrorStop : PicReadForMeasurementData.Left = 192
+                Case True : PicReadForMeasurementData.Left = 192
             End Select
         Catch ex As Exception
             DebugdateiSchreibenUndSchliessen(ex.StackTrace)
@@ -496,7 +489,7 @@ Partial Public Class FrmHaupt
                     ' form open.
                     If Not IsNothing(.FeatureID) And Not IsNothing(.DataReadingType) And Not IsNothing(.Sensor) Then
 
-                        Dim Result As Boolean = UpdateValues(AppSettings.RecivedArguments, ValueFromDevice)
+                        UpdateValues(AppSettings.RecivedArguments, ValueFromDevice)
                         Me.Close()
                     End If
                 End With
@@ -508,7 +501,7 @@ Partial Public Class FrmHaupt
 
     Private Sub CbxLanguage_DropDownClosed(sender As Object, e As EventArgs) Handles CbxLanguage.DropDownClosed
         Try
-            Dim StatusLanguage As Boolean = LanguageChanged()
+            LanguageChanged()
         Catch ex As Exception
             DebugdateiSchreibenUndSchliessen(ex.StackTrace)
         End Try
@@ -517,7 +510,7 @@ Partial Public Class FrmHaupt
     Private Sub CbxLanguage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbxLanguage.SelectedIndexChanged
         Try
             If AppSettings.FormIsLoded Then
-                Dim StatusLanguage As Boolean = LanguageChanged()
+                LanguageChanged()
             End If
         Catch ex As Exception
             DebugdateiSchreibenUndSchliessen(ex.StackTrace)

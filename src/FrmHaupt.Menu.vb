@@ -18,7 +18,6 @@ Partial Public Class FrmHaupt
         Try
 
             Dim ComObjects As List(Of Object) = Nothing
-            Dim result As Boolean
             AppSettings.FormIsLoded = False
 
             ComObjects = New List(Of Object) From {
@@ -39,12 +38,11 @@ Partial Public Class FrmHaupt
             Dim Releaser As New ReleaseComObjects
 
 
-            ' The COM objects are released on the thread that owns the form. The result of the
-            ' release is not used.
+            ' The COM objects are released on the thread that owns the form.
             If InvokeRequired Then
                 Invoke(Sub() Releaser.ReleaseComObjects(ComObjects, ""))
             Else
-                Dim released As Boolean = Releaser.ReleaseComObjects(ComObjects, "")
+                Releaser.ReleaseComObjects(ComObjects, "")
             End If
 
             ' The next start always opens on the Home panel, whichever panel was last shown.
@@ -53,7 +51,7 @@ Partial Public Class FrmHaupt
 
             ' Settings are written here, before End, because End stops the process at once and no
             ' later code or event runs.
-            result = SavedSensorSettings()
+            SavedSensorSettings()
 
             End
         Catch ex As Exception
@@ -299,7 +297,7 @@ Partial Public Class FrmHaupt
                                 filename = "User Manual.pdf"
                         End Select
 
-                        Dim result As Boolean = AlleGeoeffnetenPDFDateienSchliessen(.Path & filename)
+                        AlleGeoeffnetenPDFDateienSchliessen(.Path & filename)
                         ' The manual is opened only if it exists, so a missing file does nothing
                         ' and shows no message.
                         If File.Exists(.Path & filename) Then
@@ -435,12 +433,11 @@ Partial Public Class FrmHaupt
             End While
 
 
-            Dim ok As Boolean
             PCD.Cmd = PCD.Cmds.Add(MeasurementProgram.OBTYPE.EXTERNAL_COMMAND, True)
             PCD.Cmd.Marked = True
 
-            ok = PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.DISPLAY_TRACE, 0)
-            ok = PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.TRACE_NAME, 0)
+            PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.DISPLAY_TRACE, 0)
+            PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.TRACE_NAME, 0)
 
 
             ' A reading type of 0 passes ":M:" to the called program. Every other value, including
@@ -450,11 +447,11 @@ Partial Public Class FrmHaupt
                     ' The command line is this program's own executable, with the feature name,
                     ' mode and sensor value as one argument, all in quotes. StartUpPath is joined
                     ' without a separator, so it must end with one.
-                    ok = PCD.Cmd.SetExpression("""" & mdlVariablen.AppSettings.StartUpPath & My.Application.Info.AssemblyName & ".exe " & findcommand & ":M:" & My.Settings.ValueFromSensor & """", MeasurementProgram.ENUM_FIELD_TYPES.COMMAND_STRING, 0)
+                    PCD.Cmd.SetExpression("""" & mdlVariablen.AppSettings.StartUpPath & My.Application.Info.AssemblyName & ".exe " & findcommand & ":M:" & My.Settings.ValueFromSensor & """", MeasurementProgram.ENUM_FIELD_TYPES.COMMAND_STRING, 0)
                 Case 1
-                    ok = PCD.Cmd.SetExpression("""" & mdlVariablen.AppSettings.StartUpPath & My.Application.Info.AssemblyName & ".exe " & findcommand & ":A:" & My.Settings.ValueFromSensor & """", MeasurementProgram.ENUM_FIELD_TYPES.COMMAND_STRING, 0)
+                    PCD.Cmd.SetExpression("""" & mdlVariablen.AppSettings.StartUpPath & My.Application.Info.AssemblyName & ".exe " & findcommand & ":A:" & My.Settings.ValueFromSensor & """", MeasurementProgram.ENUM_FIELD_TYPES.COMMAND_STRING, 0)
                 Case Else
-                    ok = PCD.Cmd.SetExpression("""" & mdlVariablen.AppSettings.StartUpPath & My.Application.Info.AssemblyName & ".exe " & findcommand & ":A:" & My.Settings.ValueFromSensor & """", MeasurementProgram.ENUM_FIELD_TYPES.COMMAND_STRING, 0)
+                    PCD.Cmd.SetExpression("""" & mdlVariablen.AppSettings.StartUpPath & My.Application.Info.AssemblyName & ".exe " & findcommand & ":A:" & My.Settings.ValueFromSensor & """", MeasurementProgram.ENUM_FIELD_TYPES.COMMAND_STRING, 0)
             End Select
 
             ' The routine uses this name to find the step again. On any exception the function

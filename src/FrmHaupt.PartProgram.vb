@@ -15,109 +15,109 @@ Partial Public Class FrmHaupt
             PCD.Cmd.Marked = True
 
             ' Both the nominal and the measured vector are set to I=0, J=0, K=1.
-            Dim settext As Boolean = PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.THEO_I, 0)
-            settext = PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.THEO_J, 0)
-            settext = PCD.Cmd.PutText("1", MeasurementProgram.ENUM_FIELD_TYPES.THEO_K, 0)
-            settext = PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.MEAS_I, 0)
-            settext = PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.MEAS_J, 0)
-            settext = PCD.Cmd.PutText("1", MeasurementProgram.ENUM_FIELD_TYPES.MEAS_K, 0)
+            PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.THEO_I, 0)
+            PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.THEO_J, 0)
+            PCD.Cmd.PutText("1", MeasurementProgram.ENUM_FIELD_TYPES.THEO_K, 0)
+            PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.MEAS_I, 0)
+            PCD.Cmd.PutText("0", MeasurementProgram.ENUM_FIELD_TYPES.MEAS_J, 0)
+            PCD.Cmd.PutText("1", MeasurementProgram.ENUM_FIELD_TYPES.MEAS_K, 0)
 
             ' The numbers are toggle positions of GEN_FEAT_TYPE. If LastFeatureType matches none
             ' of the cases, the field keeps its initial toggle.
             Select Case My.Settings.LastFeatureType
                 Case SmartFixtureTypeValue.PiQuad
-                    settext = PCD.Cmd.SetToggleString(7, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(7, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.fivePoint
-                    settext = PCD.Cmd.SetToggleString(8, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(8, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.SevenPoint
-                    settext = PCD.Cmd.SetToggleString(9, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(9, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.Piamp
-                    settext = PCD.Cmd.SetToggleString(4, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(4, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.NineCircle
-                    settext = PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.ThreePoint
-                    settext = PCD.Cmd.SetToggleString(6, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(6, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.Sphere
-                    settext = PCD.Cmd.SetToggleString(3, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(3, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.Cylinder
-                    settext = PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
                 Case SmartFixtureTypeValue.Plane
-                    settext = PCD.Cmd.SetToggleString(5, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
+                    PCD.Cmd.SetToggleString(5, MeasurementProgram.ENUM_FIELD_TYPES.GEN_FEAT_TYPE)
             End Select
-            settext = PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.INOUT_TYPE)
+            PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.INOUT_TYPE)
 
             ' The nominal value goes into the theoretical and measured fields of the selected
             ' axis, and for X, Y and Z also into the second-point fields.
             Select Case My.Settings.LastAxis
                 Case AxisType.X
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X2)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X2)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X2)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X2)
                 Case AxisType.Y
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y2)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y2)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y2)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y2)
                 Case AxisType.Z
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z2)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z2)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z2)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z2)
                 Case AxisType.Diam
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_DIAM)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_DIAM)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_DIAM)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_DIAM)
                 Case AxisType.R
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_RADIUS)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_RADIUS)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_RADIUS)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_RADIUS)
                 Case AxisType.L
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_LENGTH)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_LENGTH)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_LENGTH)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_LENGTH)
                 Case AxisType.A
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_ANGLE)
-                    settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_ANGLE)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.THEO_ANGLE)
+                    PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_ANGLE)
             End Select
             ' Every axis other than the selected one is forced to 0, so for nominal 12.5 on Y the
             ' Y fields hold 12.5 and the X, Z, diameter, radius, length and angle fields hold 0.
             ' If LastAxis matches no case above, all of them end up 0.
             If My.Settings.LastAxis <> AxisType.X Then
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X2)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X2)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_X2)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_X2)
             End If
             If My.Settings.LastAxis <> AxisType.Y Then
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y2)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y2)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Y2)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Y2)
             End If
             If My.Settings.LastAxis <> AxisType.Z Then
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z2)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z2)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_Z2)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_Z2)
             End If
             If My.Settings.LastAxis <> AxisType.Diam Then
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_DIAM)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_DIAM)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_DIAM)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_DIAM)
             End If
             If My.Settings.LastAxis <> AxisType.R Then
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_RADIUS)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_RADIUS)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_RADIUS)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_RADIUS)
             End If
             If My.Settings.LastAxis <> AxisType.L Then
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_LENGTH)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_LENGTH)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_LENGTH)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_LENGTH)
             End If
             If My.Settings.LastAxis <> AxisType.A Then
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_ANGLE)
-                settext = PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_ANGLE)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.THEO_ANGLE)
+                PCD.Cmd.PutText(0, MeasurementProgram.ENUM_FIELD_TYPES.MEAS_ANGLE)
             End If
-            settext = PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.GEN_ALIGN_TYPE)
-            settext = PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.COORD_TYPE) 'Set Cardesian
+            PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.GEN_ALIGN_TYPE)
+            PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.COORD_TYPE) 'Set Cardesian
             ' The ID is what CreateDimenstioCommand refers to through REF_ID.
-            settext = PCD.Cmd.PutText(FeauterId, MeasurementProgram.ENUM_FIELD_TYPES.ID)
+            PCD.Cmd.PutText(FeauterId, MeasurementProgram.ENUM_FIELD_TYPES.ID)
             Return True
         Catch ex As Exception
             ' On an exception, any commands already added stay in the program and the function
@@ -145,9 +145,9 @@ Partial Public Class FrmHaupt
             ' The dimension gets the ID "DIM_" plus the feature name, for example "CIR1" becomes
             ' "DIM_CIR1". REF_ID must equal the ID that CreateGENERICFeature gave the feature, or
             ' the dimension points at nothing.
-            Dim settext As Boolean = PCD.Cmd.PutText("DIM_" & FeauterId, MeasurementProgram.ENUM_FIELD_TYPES.ID)
-            settext = PCD.Cmd.PutText(FeauterId, MeasurementProgram.ENUM_FIELD_TYPES.REF_ID)
-            settext = PCD.Cmd.SetToggleString(3, MeasurementProgram.ENUM_FIELD_TYPES.OUTPUT_TYPE) 'Abs Value
+            PCD.Cmd.PutText("DIM_" & FeauterId, MeasurementProgram.ENUM_FIELD_TYPES.ID)
+            PCD.Cmd.PutText(FeauterId, MeasurementProgram.ENUM_FIELD_TYPES.REF_ID)
+            PCD.Cmd.SetToggleString(3, MeasurementProgram.ENUM_FIELD_TYPES.OUTPUT_TYPE) 'Abs Value
             ' This Select replaces PCD.Cmd with the axis command. The guard at the top ensures one
             ' case always matches, so the nominal, tolerance and unit fields below never land on
             ' the start command.
@@ -170,19 +170,19 @@ Partial Public Class FrmHaupt
             PCD.Cmd.Marked = True
             ' The measured value is filled with the nominal as well, alongside the tolerances from
             ' the settings.
-            settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.NOMINAL)
-            settext = PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.DIM_MEASURED)
-            settext = PCD.Cmd.PutText(My.Settings.UpperTolerance, MeasurementProgram.ENUM_FIELD_TYPES.F_PLUS_TOL)
-            settext = PCD.Cmd.PutText(My.Settings.LowerTolerance, MeasurementProgram.ENUM_FIELD_TYPES.F_MINUS_TOL)
-            settext = PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.OUTPUT_TO_REPORT) 'Output to Report "Dimension Only"
+            PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.NOMINAL)
+            PCD.Cmd.PutText(My.Settings.LastNominalValue, MeasurementProgram.ENUM_FIELD_TYPES.DIM_MEASURED)
+            PCD.Cmd.PutText(My.Settings.UpperTolerance, MeasurementProgram.ENUM_FIELD_TYPES.F_PLUS_TOL)
+            PCD.Cmd.PutText(My.Settings.LowerTolerance, MeasurementProgram.ENUM_FIELD_TYPES.F_MINUS_TOL)
+            PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.OUTPUT_TO_REPORT) 'Output to Report "Dimension Only"
 
             ' The unit toggle follows the open part program. For any unit other than INCH or MM,
             ' UNIT_TYPE keeps whatever the new command starts with.
             Select Case PCD.App.ActivePartProgram.Units
                 Case MeasurementProgram.UNITTYPE.INCH
-                    settext = PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.UNIT_TYPE)
+                    PCD.Cmd.SetToggleString(1, MeasurementProgram.ENUM_FIELD_TYPES.UNIT_TYPE)
                 Case MeasurementProgram.UNITTYPE.MM
-                    settext = PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.UNIT_TYPE)
+                    PCD.Cmd.SetToggleString(2, MeasurementProgram.ENUM_FIELD_TYPES.UNIT_TYPE)
             End Select
             ' The end command closes the block opened by the start command and must follow the
             ' axis command.

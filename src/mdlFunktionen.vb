@@ -61,7 +61,7 @@ Module mdlFunktionen
                 ' The main form is hidden before the system-modal message, so only the message
                 ' stays visible.
                 FrmHaupt.Hide()
-                Dim bOK As Boolean = RemovePathFromString(Fehler)
+                RemovePathFromString(Fehler)
                 ' The log always gets the full, unshortened error text. It goes after a header
                 ' line with date, time, product name and version. FileOpen in Append mode creates
                 ' Debug.txt if it does not exist.
@@ -601,7 +601,7 @@ Module mdlFunktionen
                         ' and the form is closed.
                         With AppSettings.RecivedArguments
                             If Not IsNothing(.FeatureID) And Not IsNothing(.DataReadingType) And Not IsNothing(.Sensor) Then
-                                Dim UpdateStatus As Boolean = UpdateValues(AppSettings.RecivedArguments, dgvMeasurementData.Rows(i).Cells("Value").Value)
+                                UpdateValues(AppSettings.RecivedArguments, dgvMeasurementData.Rows(i).Cells("Value").Value)
                                 AppSettings.RecivedArguments = Nothing
 
                                 FrmHaupt.Close()
@@ -843,7 +843,7 @@ Module mdlFunktionen
         Try
             With FrmHaupt
                 If .PanSettings.Visible Then
-                    Dim bolReturn As Boolean = CheckSettings()
+                    CheckSettings()
                 End If
 
                 .PanHome.Visible = False
@@ -862,7 +862,7 @@ Module mdlFunktionen
         Try
             With FrmHaupt
                 If .PanSettings.Visible Then
-                    Dim bolReturn As Boolean = CheckSettings()
+                    CheckSettings()
                 End If
 
                 .PanHome.Visible = True
@@ -881,7 +881,7 @@ Module mdlFunktionen
         Try
             With FrmHaupt
                 If .PanSettings.Visible Then
-                    Dim bolReturn As Boolean = CheckSettings()
+                    CheckSettings()
                 End If
 
                 .PanHome.Visible = False
@@ -902,7 +902,7 @@ Module mdlFunktionen
     ''' </summary>
     Public Function CheckSettings() As Boolean
         Try
-            Dim bReturn As Boolean = SavedSensorSettings()
+            SavedSensorSettings()
 
             AppSettings.Sensors = GetSensorSettingsFromXMLFile()
 

@@ -26,8 +26,6 @@ Module mdlSprache
   '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
   Public Sub SpracheLaden()
 
-    Dim lastline As Boolean = True
-
     Dim cKey As String = ""
 
     '# Listen leeren
@@ -114,7 +112,7 @@ Module mdlSprache
 
       ' Not applies to the whole comparison, so this is Not (Exists = True) and leaves the sub
       ' only when resource.dll is missing.
-      If Not IO.File.Exists(AppSettings.FolderAlleUserSettings & "LanguageFiles\" & "resource.dll") = lastline Then
+      If Not IO.File.Exists(AppSettings.FolderAlleUserSettings & "LanguageFiles\" & "resource.dll") = True Then
         Exit Sub
       End If
       '# Anwendung über diese Variablen und der resource.dll informieren                     
@@ -185,7 +183,7 @@ Module mdlSprache
             ' A header needs a colon too, and the section is the text after it. For example,
             ' "x:[Menu]" selects "[Menu]". A header without a colon fails the Contains check above
             ' and is ignored.
-            If (cKey.Contains("[") And cKey.Contains("]")) = lastline Then
+            If (cKey.Contains("[") And cKey.Contains("]")) = True Then
               AktuellerBereich = Split(cKey, ":")(1)
             End If
           End If
