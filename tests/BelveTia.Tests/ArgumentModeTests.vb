@@ -1,7 +1,7 @@
 Imports MeasurementProgram
 
 ''' <summary>
-''' J11: started by the measuring program as an external command, with FEATURE:MODE:SENSOR. The
+''' Started by the measuring program as an external command, with FEATURE:MODE:SENSOR. The
 ''' rules of UpdateValues are tested here; the argument mode itself ends the process, so it runs in a
 ''' child process with the argument as its command line.
 ''' </summary>

@@ -69,9 +69,9 @@ Friend Class Behind
         CallPrivate("MeasurementDataTabel")
         Form.CbxHandshakes.Items.AddRange(New Object() {Handshake.None, Handshake.XOnXOff, Handshake.RequestToSend, Handshake.RequestToSendXOnXOff})
         Form.CbxHandshakes.Text = CallPrivate("getHandshake", Settings.Handshake.ToString()).ToString()
-        Form.CbxParity.Items.AddRange(New Object() {Parity.None, Parity.Odd, Parity.Even, Parity.Mark, Parity.Space, Parity.Even})
+        Form.CbxParity.Items.AddRange(New Object() {Parity.None, Parity.Odd, Parity.Even, Parity.Mark, Parity.Space})
         Form.CbxParity.Text = CallPrivate("getParity", Settings.Parity.ToString()).ToString()
-        Form.CbxStopBits.Items.AddRange(New Object() {StopBits.None, StopBits.One, StopBits.Two, StopBits.OnePointFive})
+        Form.CbxStopBits.Items.AddRange(New Object() {StopBits.One, StopBits.Two, StopBits.OnePointFive})
         Form.CbxStopBits.Text = CallPrivate("getStopBits", Settings.StopBits.ToString()).ToString()
         Form.TbxBaudRate.Text = Settings.BaudRate
         Form.TbxDataBits.Text = Settings.DataBits

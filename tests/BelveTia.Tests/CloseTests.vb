@@ -1,5 +1,5 @@
 ''' <summary>
-''' J14, J15: closing the window, and the error path; both end the process, so they run in a child
+''' Closing the window, and the error path; both end the process, so they run in a child
 ''' process.
 ''' </summary>
 Public Class CloseTests

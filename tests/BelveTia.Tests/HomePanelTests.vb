@@ -1,5 +1,5 @@
 ''' <summary>
-''' J7, J8: reading the sensors on the Home panel, from the TwinTo20 device stand-in. With every
+''' Reading the sensors on the Home panel, from the TwinTo20 device stand-in. With every
 ''' sensor connected the load goes on to the argument mode, which reads Command(): so these run in a
 ''' child process, whose command line is the program's.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' J2: the menu icons and the info icon's menu; J12, J13: the Info panel.
+''' The menu icons and the info icon's menu, and the Info panel.
 ''' </summary>
 Public Class MenuTests
 

@@ -1,7 +1,7 @@
 Imports MeasurementProgram
 
 ''' <summary>
-''' J9, J10: the command properties and writing the commands into the part program.
+''' The command properties and writing the commands into the part program.
 ''' </summary>
 Public Class PartProgramPanelTests
 

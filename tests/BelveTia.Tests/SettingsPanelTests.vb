@@ -1,7 +1,7 @@
 Imports System.IO.Ports
 
 ''' <summary>
-''' J3, J4, J5, J6: the Settings panel.
+''' The Settings panel.
 ''' </summary>
 Public Class SettingsPanelTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' J1: the start.
+''' The start.
 ''' </summary>
 Public Class StartTests
 
